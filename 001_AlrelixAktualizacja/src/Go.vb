@@ -1,6 +1,6 @@
 Public Class Go
 
-    Private Pliki As New ClassPliki
+    Private Pliki As New SystemAlrelix
     Dim Plik_pobierany As String = "akcja.txt"
     Dim podkatalog_aktualizacja As String = CurDir() & "\Aktualizacja\"
     Dim Plik_Path As String = podkatalog_aktualizacja & Plik_pobierany
@@ -24,6 +24,7 @@ Public Class Go
             Pliki.myTablica_wczytaj_z_Pliku(nazwy_plikow, Ile_plików_do_pobrania, Plik_Path, "", False)
         Else
             Label_Informacja.Text = "Nie zaktualizowano !"
+            Timer_On = False
             Button_Zamknij.Visible = True
             Button_Aktualizuj.Visible = False
         End If
@@ -31,9 +32,9 @@ Public Class Go
 
     Private Sub Start_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated
         ' The copy runs on the first tick, 4000 ms after the form is activated. CopyUpdateFiles
-        ' then closes the form.
+        ' then closes the form. Without akcja.txt the timer stays off.
         Timer.Interval = 4000
-        Timer.Enabled = True
+        Timer.Enabled = Timer_On
     End Sub
     Private Sub Timer_Tick(ByVal Sender As System.Object, _
 ByVal e As System.EventArgs) Handles Timer.Tick
