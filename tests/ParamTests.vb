@@ -21,10 +21,7 @@ Public Class ParamTests
 
     <Fact>
     Public Sub Values_land_in_the_fields_their_indices_name()
-        Dim w(53) As String
-        For i = 0 To 53
-            w(i) = CStr(i)
-        Next
+        Dim w = Enumerable.Range(0, 54).Select(Function(i) CStr(i)).ToArray()
         Dim zus As IDictionary(Of String, Object) = New ExpandoObject(), skala As IDictionary(Of String, Object) = New ExpandoObject()
         Dim umowy As IDictionary(Of String, Object) = New ExpandoObject(), inne As IDictionary(Of String, Object) = New ExpandoObject()
         Param.Parametry_Load_Zmienne(zus, skala, umowy, inne, w)

@@ -19,10 +19,7 @@ Public Class SkladTests
 
     <Fact>
     Public Sub Values_land_in_the_salary_record_by_position()
-        Dim u(150) As String
-        For i = 0 To 150
-            u(i) = CStr(i)
-        Next
+        Dim u = Enumerable.Range(0, 151).Select(Function(i) CStr(i)).ToArray()
         Dim wynagrodzenie As IDictionary(Of String, Object) = New ExpandoObject()
         Sklad.Zmienna(wynagrodzenie, u)
         Assert.Equal(Of Object)({"0", "62", "74", "150", "76", "76", "76", "101"},
