@@ -19,12 +19,11 @@ Public MustInherit Class TempFolder
     End Sub
 
     ''' <summary>Writes lines to a file under the folder, creating its subfolder.</summary>
-    Protected Function Plik(name As String, ParamArray lines As String()) As String
+    Protected Sub Plik(name As String, ParamArray lines As String())
         Dim full = Path.Combine(Folder, name)
         Directory.CreateDirectory(Path.GetDirectoryName(full))
         File.WriteAllLines(full, lines)
-        Return full
-    End Function
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.SetCurrentDirectory(Previous)
