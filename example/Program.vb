@@ -28,9 +28,9 @@ Module Program
         Console.WriteLine(Par_N(45) & ": " & myUmowy.Koszty_Um_Zlec)
         Console.WriteLine(Par_N(51) & ": " & myZUS.FEP)
 
-        Dim Sklad_L(150) As Integer, Sklad_N(150) As String, Sklad_U(150) As String
+        Dim Sklad_L(154) As Integer, Sklad_N(154) As String, Sklad_U(154) As String
         Dim sklad As New LoadClass
-        sklad.Tablica(Sklad_L, Sklad_N, Sklad_U, 150)
+        sklad.Tablica(Sklad_L, Sklad_N, Sklad_U, 154)
         Dim myWynagrodzenieUstaw As Object = New ExpandoObject()
         sklad.Zmienna(myWynagrodzenieUstaw, Sklad_U)
         For i = 0 To 3

@@ -19,10 +19,10 @@ Public Class SkladTests
 
     <Fact>
     Public Sub Values_land_in_the_salary_record_by_position()
-        Dim u = Enumerable.Range(0, 151).Select(Function(i) CStr(i)).ToArray()
+        Dim u = Enumerable.Range(0, 155).Select(Function(i) CStr(i)).ToArray()
         Dim wynagrodzenie As IDictionary(Of String, Object) = New ExpandoObject()
         Sklad.Zmienna(wynagrodzenie, u)
-        Assert.Equal(Of Object)({"0", "62", "74", "150", "76", "76", "76", "101"},
+        Assert.Equal(Of Object)({"0", "62", "74", "150", "76", "151", "153", "101"},
                      {wynagrodzenie("A000_Zasadnicze"), wynagrodzenie("F009_Akordowa_09"), wynagrodzenie("U001_Urlop_Ekwiwalent"),
                       wynagrodzenie("Kierowca_Zagraniczny_Delegacja_wirytualna"), wynagrodzenie("U101_Urlop_ilość_godzin_urlopu"),
                       wynagrodzenie("U201_Urlop_bezpłatny_ilość_godzin"), wynagrodzenie("U301_Nieobecnosc_nieusprawiedliwiona_ilość_godzin"),

@@ -63,8 +63,9 @@ Public Class LoadParamClass
                  "składka na FEP za pracownika [%]",
                  "procent do delegacji wirytualnej kier. zagr. [%]",
                  "podstawa kryterium do ZUS kier. zagr. [zł] "}
+        Dim s1R As IO.StreamReader = Nothing
         Try
-            Dim s1R As IO.StreamReader = IO.File.OpenText(oS_B)
+            s1R = IO.File.OpenText(oS_B)
             ' The bounds are inclusive, so ilePar + 1 lines are read and each array must hold at
             ' least that many elements. A file with fewer lines fails at GetChar on the empty line
             ' and ends in the Catch.
@@ -88,7 +89,8 @@ Public Class LoadParamClass
 
         Catch ex As Exception
             ' Every exception ends here. Entries read before the failing line keep their new
-            ' values.
+            ' values, and the file is closed.
+            If s1R IsNot Nothing Then s1R.Close()
             MsgBox("Wystapił nieoczekiwany błąd programu.     " + vbCrLf + vbCrLf + "Uszkodzony lub brak pliku: param.bfz " + vbCrLf + vbCrLf + "Odtwórz bazę z kopi bezpieczeństwa" + vbCrLf + vbCrLf + " Procedura: ParamAlrelix/Parametry_Load_Tablica() " + vbCrLf + vbCrLf)
         End Try
     End Sub

@@ -62,7 +62,7 @@ Public Class LoadClass
     End Sub
 
     ''' <summary>
-    ''' Copies the salary values into the record purely by position. Sklad_U must reach index 150,
+    ''' Copies the salary values into the record purely by position. Sklad_U must reach index 154,
     ''' and inserting a value in the middle shifts every later index. Members of
     ''' myWynagrodzenieUstaw are bound at run time, so a misspelt name fails only when this line
     ''' executes.
@@ -174,11 +174,11 @@ Public Class LoadClass
         myWynagrodzenieUstaw.D012_Dodatek_Wychowawczy = Sklad_U(98)
         myWynagrodzenieUstaw.D011_Dodatek_Inne = Sklad_U(99)
         myWynagrodzenieUstaw.R007_Dopłata_do_wynagrodzenia_Kwota = Sklad_U(100)
-        myWynagrodzenieUstaw.U201_Urlop_bezpłatny_ilość_godzin = Sklad_U(76)
-        myWynagrodzenieUstaw.U202_Urlop_bezpłatny_ilość_dni = Sklad_U(77)
+        myWynagrodzenieUstaw.U201_Urlop_bezpłatny_ilość_godzin = Sklad_U(151)
+        myWynagrodzenieUstaw.U202_Urlop_bezpłatny_ilość_dni = Sklad_U(152)
         myWynagrodzenieUstaw.U205_Urlop_bezpłatny_Potrącenie = Sklad_U(101)
-        myWynagrodzenieUstaw.U301_Nieobecnosc_nieusprawiedliwiona_ilość_godzin = Sklad_U(76)
-        myWynagrodzenieUstaw.U302_Nieobecnosc_nieusprawiedliwiona_ilość_dni = Sklad_U(77)
+        myWynagrodzenieUstaw.U301_Nieobecnosc_nieusprawiedliwiona_ilość_godzin = Sklad_U(153)
+        myWynagrodzenieUstaw.U302_Nieobecnosc_nieusprawiedliwiona_ilość_dni = Sklad_U(154)
         myWynagrodzenieUstaw.U305_Nieobecnosc_nieusprawiedliwiona_potracenie = Sklad_U(102)
         myWynagrodzenieUstaw.U409_Urlop_okolicznosciowy_wynagrodzenie = Sklad_U(103)
         myWynagrodzenieUstaw.U401_Urlop_okolicznosciowy_ilość_godzin_urlopu = Sklad_U(104)
@@ -228,7 +228,7 @@ Public Class LoadClass
         myWynagrodzenieUstaw.stawka_za_godzine = Sklad_U(146)
         myWynagrodzenieUstaw.U999_Urlop_Rekompesata = Sklad_U(147)
         myWynagrodzenieUstaw.Z099_Ch_Rekompesata = Sklad_U(148)
-        ' Index 150 is the last one read, so Sklad_U needs at least 151 elements.
+        ' With 151 to 154 for unpaid leave and absence above, Sklad_U needs at least 155 elements.
         myWynagrodzenieUstaw.Kierowca_Zagraniczny_Dodatek_zagraniczny = Sklad_U(149)
         myWynagrodzenieUstaw.Kierowca_Zagraniczny_Delegacja_wirytualna = Sklad_U(150)
     End Sub

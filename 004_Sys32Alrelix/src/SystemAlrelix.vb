@@ -112,6 +112,7 @@ Public Class SystemAlrelix
             ile_jest_Rekordów = ile_jest_Rekordów - 1
 
         Catch ex As Exception
+            ile_jest_Rekordów = -1
             MsgBox("Wystapił nieoczekiwany błąd programu - Sollelix 2022(C)     " & vbCrLf & vbCrLf &
                    "Uszkodzony lub brak pliku : " & vbCrLf & vbCrLf &
                     myFullPath & vbCrLf & vbCrLf &
