@@ -1,9 +1,6 @@
 Public Class Go
 
     Private Pliki As New SystemAlrelix
-    Dim Plik_pobierany As String = "akcja.txt"
-    Dim podkatalog_aktualizacja As String = CurDir() & "\Aktualizacja\"
-    Dim Plik_Path As String = podkatalog_aktualizacja & Plik_pobierany
 
     Dim Ile_plików_do_pobrania As Integer = 0
     Dim nazwy_plikow(5) As String
